@@ -324,12 +324,15 @@ Public Class MainForm
     Private Sub DeleteToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DeleteToolStripMenuItem.Click
         ' Expects the playlist file to be named after the playlist, inside the relative playlists
         ' folder.
-        Dim file As String = "playlists\" & getPlaylist.name & ".xml"
+        Dim file As String = Path.Combine("playlists", getPlaylist.name & ".xml")
         If IO.File.Exists(file) Then
             IO.File.Delete(file)
         End If
         ' This must run before the list box removal, which changes SelectedIndex.
         playlists.RemoveAt(ListBoxPlaylists.SelectedIndex)
+        ' The deleted playlist was the loaded one: no playlist is loaded now.
+        lastSelectedPlaylist = -1
+        ListViewTracks.Items.Clear()
         ListBoxPlaylists.Items.RemoveAt(ListBoxPlaylists.SelectedIndex)
     End Sub
 
