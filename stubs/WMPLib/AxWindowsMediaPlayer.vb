@@ -49,15 +49,14 @@ Namespace WMPLib
         ''' A 16-byte value is a GUID, written as {GUID} in upper case.
         ''' </summary>
         Public Function getItemInfo(ByVal attribute As String) As String
-            Dim data As TagLib.ByteVector = Nothing
             Dim id3 As TagLib.Id3v2.Tag = TryCast(file.GetTag(TagLib.TagTypes.Id3v2), TagLib.Id3v2.Tag)
             Dim asf As TagLib.Asf.Tag = TryCast(file.GetTag(TagLib.TagTypes.Asf), TagLib.Asf.Tag)
-            If id3 IsNot Nothing AndAlso TagLib.Id3v2.PrivateFrame.Get(id3, attribute, False) IsNot Nothing Then
-                data = TagLib.Id3v2.PrivateFrame.Get(id3, attribute, False).PrivateData
+            Dim frame As TagLib.Id3v2.PrivateFrame = If(id3 Is Nothing, Nothing, TagLib.Id3v2.PrivateFrame.Get(id3, attribute, False))
+            Dim data As TagLib.ByteVector = Nothing
+            If frame IsNot Nothing Then
+                data = frame.PrivateData
             ElseIf asf IsNot Nothing Then
-                For Each descriptor As TagLib.Asf.ContentDescriptor In asf.GetDescriptors(attribute)
-                    data = descriptor.ToByteVector()
-                Next
+                data = asf.GetDescriptors(attribute).Select(Function(d) d.ToByteVector()).FirstOrDefault()
             End If
             If data Is Nothing OrElse data.Count <> 16 Then Return ""
             Return New Guid(data.Data).ToString("B").ToUpper()

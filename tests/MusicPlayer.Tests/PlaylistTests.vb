@@ -38,13 +38,13 @@ Public Class PlaylistTests
             media.Tag.Title = "Morning" : media.Tag.Performers = {"Ann"} : media.Tag.Album = "Days" : media.Tag.Year = 1999 : media.Tag.Genres = {"Jazz"}
             media.Save()
         End Using
-        WritePlaylist(folder, "A", song, Path.Combine(folder, "gone.mp3"))
+        WritePlaylist(folder, "A", song, WriteWav(Path.Combine(folder, "plain.wav"), 0.1))
         WritePlaylist(folder, "B")
         Using form As MainForm = StartIn(folder)
             form.ListBoxPlaylists.SelectedItem = "A"
             Dim rows = form.ListViewTracks.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
             Assert.Equal({"Morning", "Ann", "Days", "1999", "Jazz"}, rows(0))
-            Assert.Equal({"gone.mp3", "", "", "", ""}, rows(1))
+            Assert.Equal({"plain.wav", "", "", "", ""}, rows(1))
             form.ListViewTracks.Items(1).Selected = True
             form.DeleteToolStripMenuItem1.PerformClick()
             form.ListBoxPlaylists.SelectedItem = "B"
