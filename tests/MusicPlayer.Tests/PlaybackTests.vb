@@ -3,11 +3,11 @@ Imports System.IO
 Public Class PlaybackTests
     Private ReadOnly folder As String = NewFolder()
 
-    Private Function Play(ByVal row As Integer, ParamArray files() As String) As MainForm
+    Private Function Play(ParamArray files() As String) As MainForm
         WritePlaylist(folder, "Mix", files)
         Dim form As MainForm = StartIn(folder)
         form.ListBoxPlaylists.SelectedIndex = 0
-        form.ListViewTracks.Items(row).Selected = True
+        form.ListViewTracks.Items(0).Selected = True
         Raise(form.ListViewTracks, "OnDoubleClick", EventArgs.Empty)
         Return form
     End Function
@@ -23,7 +23,7 @@ Public Class PlaybackTests
         Using art As New Bitmap(3, 3)
             art.Save(Path.Combine(folder, "AlbumArt_{" & id.ToString().ToUpper() & "}_Large.jpg"), Imaging.ImageFormat.Jpeg)
         End Using
-        Using form As MainForm = Play(0, song, WriteWav(Path.Combine(folder, "plain.wav"), 1))
+        Using form As MainForm = Play(song, WriteWav(Path.Combine(folder, "plain.wav"), 1))
             Assert.Equal(song, form.WindowsMediaPlayer.URL)
             Assert.Equal("Name: Morning", form.txtName.Text)
             Assert.Equal("Duration: 00:01", form.txtDuration.Text)
@@ -38,7 +38,7 @@ Public Class PlaybackTests
     Sub PlaysTheNextRowWhenATrackEndsAndStopsAfterTheLast()
         Dim first As String = WriteWav(Path.Combine(folder, "1.wav"), 0.2)
         Dim second As String = WriteWav(Path.Combine(folder, "2.wav"), 0.2)
-        Using form As MainForm = Play(0, first, second)
+        Using form As MainForm = Play(first, second)
             WaitFor(Function() form.WindowsMediaPlayer.URL = second)
             Assert.Equal(1, form.ListViewTracks.SelectedIndices(0))
             Assert.Equal("Name: 2", form.txtName.Text)
@@ -57,7 +57,7 @@ Public Class PlaybackTests
         Music_Player.My.Settings.WMPErrors = True
         Try
             Answer(Read(messages))
-            Using form As MainForm = Play(0, Path.Combine(folder, "missing.wav"), good)
+            Using form As MainForm = Play(Path.Combine(folder, "missing.wav"), good)
                 WaitFor(Function() form.WindowsMediaPlayer.URL = good)
                 Assert.StartsWith("Item: 0" & Environment.NewLine & "Code: ", messages.Single())
                 Assert.Contains("missing.wav", messages.Single())
