@@ -89,13 +89,13 @@ Public Class MainForm
                 For i = 0 To Me.WindowsMediaPlayer.Error.errorCount - 1
                     Dim strCodeErr As String = Me.WindowsMediaPlayer.Error.Item(i).errorCode
                     Dim strCustomErr As String = Me.WindowsMediaPlayer.Error.Item(i).errorDescription
-                    MessageBox.Show("Item: " & Me.ListViewTracks.SelectedIndices(0) & Environment.NewLine & "Code: " & strCodeErr & Environment.NewLine & "Description: " & strCustomErr)
+                    MessageBox.Show("Item: " & If(Me.ListViewTracks.SelectedIndices.Count > 0, Me.ListViewTracks.SelectedIndices(0), -1) & Environment.NewLine & "Code: " & strCodeErr & Environment.NewLine & "Description: " & strCustomErr)
                     Me.WindowsMediaPlayer.Error.webHelp()
                 Next i
                 Me.WindowsMediaPlayer.Error.clearErrorQueue()
             End If
         End If
-        If Me.ListViewTracks.SelectedIndices(0) < (Me.ListViewTracks.Items.Count - 1) Then
+        If Me.ListViewTracks.SelectedIndices.Count > 0 AndAlso Me.ListViewTracks.SelectedIndices(0) < (Me.ListViewTracks.Items.Count - 1) Then
             Me.ListViewTracks.Items.Item(Me.ListViewTracks.SelectedIndices(0) + 1).Selected = True
             ' The next track starts on the timer tick, not inside this event handler.
             Me.TimerChangeTrack.Enabled = True
@@ -108,7 +108,7 @@ Public Class MainForm
         ' If the worker is still busy with the previous track, no new run starts for this media.
         Me.AlbumArtThread.CancelAsync()
         If Not Me.AlbumArtThread.IsBusy Then
-            Me.AlbumArtThread.RunWorkerAsync()
+            Me.AlbumArtThread.RunWorkerAsync(Me.WindowsMediaPlayer.currentMedia)
         End If
     End Sub
 
@@ -141,7 +141,8 @@ Public Class MainForm
 #End Region
 
     Private Sub ListViewTracks_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListViewTracks.DragDrop
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
+        ' Files dropped while no playlist is selected have nowhere to go and are ignored.
+        If e.Data.GetDataPresent(DataFormats.FileDrop) And Not getPlaylist() Is Nothing Then
             Dim FileList() As String = e.Data.GetData(DataFormats.FileDrop)
             For a = 0 To FileList.Length - 1
                 addToLibrary(New Track(FileList(a)))
@@ -241,27 +242,29 @@ Public Class MainForm
 
     ''' <summary>
     ''' The art file is looked up next to the media as AlbumArt_&lt;collection id&gt;_Large.jpg. For
-    ''' example, id 5 gives "AlbumArt_5_Large.jpg".
+    ''' example, id 5 gives "AlbumArt_5_Large.jpg". The worker gets the media from MediaChange and
+    ''' sets the picture box through Invoke, so it touches neither control from its own thread.
     ''' </summary>
     Private Sub AlbumArtThread_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles AlbumArtThread.DoWork
-        If Not Me.WindowsMediaPlayer.currentMedia Is Nothing Then
-            Dim AlbumArtFile As String = Path.Combine(Path.GetDirectoryName(WindowsMediaPlayer.currentMedia.sourceURL), _
-                                                      String.Format("AlbumArt_{0}_Large.jpg", WindowsMediaPlayer.currentMedia.getItemInfo("WM/WMCollectionID")))
+        If Not e.Argument Is Nothing Then
+            Dim AlbumArtFile As String = Path.Combine(Path.GetDirectoryName(e.Argument.sourceURL), _
+                                                      String.Format("AlbumArt_{0}_Large.jpg", e.Argument.getItemInfo("WM/WMCollectionID")))
             If File.Exists(AlbumArtFile) Then
                 ' The shown bitmap is built from an in-memory copy, so it does not depend on the
-                ' jpg file.
-                Dim s As New MemoryStream()
-                Dim image As Image = New Bitmap(AlbumArtFile)
-                image.Save(s, System.Drawing.Imaging.ImageFormat.Bmp)
-                s.Position = 0
+                ' jpg file, which is released with the stream and the loaded copies.
+                Using s As New MemoryStream(), image As Image = New Bitmap(AlbumArtFile)
+                    image.Save(s, System.Drawing.Imaging.ImageFormat.Bmp)
+                    s.Position = 0
 
-                Me.PictureAlbumArt.Image = New Bitmap(Bitmap.FromStream(s))
-
+                    Using copy As Image = Bitmap.FromStream(s)
+                        Me.Invoke(New MethodInvoker(Sub() Me.PictureAlbumArt.Image = New Bitmap(copy)))
+                    End Using
+                End Using
             Else
-                Me.PictureAlbumArt.Image = My.Resources.DefaultAlbumArt
+                Me.Invoke(New MethodInvoker(Sub() Me.PictureAlbumArt.Image = My.Resources.DefaultAlbumArt))
             End If
         Else
-            Me.PictureAlbumArt.Image = My.Resources.DefaultAlbumArt
+            Me.Invoke(New MethodInvoker(Sub() Me.PictureAlbumArt.Image = My.Resources.DefaultAlbumArt))
         End If
     End Sub
 
@@ -269,8 +272,9 @@ Public Class MainForm
         Dim newPlay As New Playlist
         Dim str As String = InputBox("Type the name of the new playlist.", "Create playlist")
 
-        ' InputBox returns an empty string on Cancel, so Cancel creates no playlist.
-        If Not str = "" Then
+        ' InputBox returns an empty string on Cancel, so Cancel creates no playlist. An existing
+        ' playlist's name is refused, since creating the file would empty that playlist.
+        If Not str = "" And Not File.Exists(Path.Combine("playlists", str & ".xml")) Then
             newPlay.Create(str)
             playlists.Add(newPlay)
             ListBoxPlaylists.Items.Add(newPlay.name)
@@ -297,7 +301,10 @@ Public Class MainForm
     End Sub
 
     Private Sub RenameToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RenameToolStripMenuItem.Click
-        getPlaylist().name = InputBox("Type the new playlist name.", "Rename playlist", getPlaylist().name)
+        Dim str As String = InputBox("Type the new playlist name.", "Rename playlist", getPlaylist().name)
+        ' InputBox returns an empty string on Cancel, which keeps the name. The name of another
+        ' existing playlist is refused too, as its file is in the way.
+        If Not str = "" And Not File.Exists(Path.Combine("playlists", str & ".xml")) Then getPlaylist().name = str
         ListBoxPlaylists.Items(ListBoxPlaylists.SelectedIndex) = getPlaylist().name
     End Sub
 

@@ -27,6 +27,9 @@ Public Class PlaybackTests
             Assert.Equal(song, form.WindowsMediaPlayer.URL)
             Assert.Equal("Name: Morning", form.txtName.Text)
             Assert.Equal("Duration: 00:01", form.txtDuration.Text)
+            ' The worker hands the art to the UI thread, so it is not shown until messages are pumped.
+            Threading.Thread.Sleep(500)
+            Assert.NotEqual(3, form.PictureAlbumArt.Image.Width)
             WaitFor(Function() form.PictureAlbumArt.Image.Width = 3 And Not form.AlbumArtThread.IsBusy)
             form.ListViewTracks.Items(1).Selected = True
             Raise(form.ListViewTracks, "OnDoubleClick", EventArgs.Empty)

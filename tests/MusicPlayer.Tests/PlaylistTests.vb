@@ -18,17 +18,26 @@ Public Class PlaylistTests
     End Function
 
     <Fact>
-    Sub NewPlaylistCreatesTheTypedNameAndRefusesAnEmptyOne()
+    Sub NewPlaylistCreatesTheTypedNameAndNewOrRenameRefuseAnEmptyOrTakenOne()
         Dim messages As New List(Of String)
+        WritePlaylist(folder, "Old", "/music/a.mp3")
         Using form As MainForm = StartIn(folder)
             Answer(Type("Road"))
             form.NewPlaylistToolStripMenuItem.PerformClick()
             Answer(Type(""), Read(messages))
             form.NewPlaylistToolStripMenuItem.PerformClick()
-            Assert.Equal({"Road"}, form.ListBoxPlaylists.Items.Cast(Of String))
-            Assert.Equal({"Please enter a name."}, messages)
+            Answer(Type("Old"), Read(messages))
+            form.NewPlaylistToolStripMenuItem.PerformClick()
+            Assert.Equal({"Please enter a name.", "Please enter a name."}, messages)
+            form.ListBoxPlaylists.SelectedItem = "Road"
+            Answer(Sub(box) box.CancelButton.PerformClick())
+            form.RenameToolStripMenuItem.PerformClick()
+            Answer(Type("Old"))
+            form.RenameToolStripMenuItem.PerformClick()
+            Assert.Equal({"Old", "Road"}, form.ListBoxPlaylists.Items.Cast(Of String))
         End Using
-        Assert.Equal({PlaylistFile("Road")}, Directory.GetFiles(Path.Combine(folder, "playlists")))
+        Assert.Equal({PlaylistFile("Old"), PlaylistFile("Road")}, Directory.GetFiles(Path.Combine(folder, "playlists")).OrderBy(Function(f) f))
+        Assert.Equal({"/music/a.mp3"}, SavedTracks("Old"))
     End Sub
 
     <Fact>
@@ -75,13 +84,15 @@ Public Class PlaylistTests
     End Sub
 
     <Fact>
-    Sub AddSongsAndAddDirectoryAskForAPlaylistFirst()
+    Sub AddSongsAndAddDirectoryAskForAPlaylistFirstAndADropWithoutOneIsIgnored()
         Dim messages As New List(Of String)
         Using form As MainForm = StartIn(folder)
             Answer(Read(messages))
             form.AddSongToolStripMenuItem.PerformClick()
             Answer(Read(messages))
             form.AddDirectoryToolStripMenuItem.PerformClick()
+            Raise(form.ListViewTracks, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {"/music/a.mp3"}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+            Assert.Empty(form.ListViewTracks.Items)
         End Using
         Assert.Equal({"Please select a playlist.", "Please select a playlist."}, messages)
     End Sub
