@@ -57,7 +57,7 @@ Partial Class MainForm
         Me.CutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CopyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PasteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.DeleteToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DeleteTrackToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DeleteAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         CType(Me.WindowsMediaPlayer, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MenuStrip.SuspendLayout()
@@ -295,7 +295,7 @@ Partial Class MainForm
         '
         'ContextTrackItem
         '
-        Me.ContextTrackItem.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.DeleteToolStripMenuItem1, Me.DeleteAllToolStripMenuItem})
+        Me.ContextTrackItem.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.DeleteTrackToolStripMenuItem, Me.DeleteAllToolStripMenuItem})
         Me.ContextTrackItem.Name = "ContextTrackItem"
         Me.ContextTrackItem.Size = New System.Drawing.Size(125, 114)
         '
@@ -317,11 +317,11 @@ Partial Class MainForm
         Me.PasteToolStripMenuItem.Size = New System.Drawing.Size(124, 22)
         Me.PasteToolStripMenuItem.Text = "Paste"
         '
-        'DeleteToolStripMenuItem1
+        'DeleteTrackToolStripMenuItem
         '
-        Me.DeleteToolStripMenuItem1.Name = "DeleteToolStripMenuItem1"
-        Me.DeleteToolStripMenuItem1.Size = New System.Drawing.Size(124, 22)
-        Me.DeleteToolStripMenuItem1.Text = "Delete"
+        Me.DeleteTrackToolStripMenuItem.Name = "DeleteTrackToolStripMenuItem"
+        Me.DeleteTrackToolStripMenuItem.Size = New System.Drawing.Size(124, 22)
+        Me.DeleteTrackToolStripMenuItem.Text = "Delete"
         '
         'DeleteAllToolStripMenuItem
         '
@@ -389,7 +389,7 @@ Partial Class MainForm
     Friend WithEvents RenameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ListBoxPlaylists As System.Windows.Forms.ListBox
     Friend WithEvents ContextTrackItem As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents DeleteToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteTrackToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -343,7 +343,7 @@ Public Class MainForm
         ListBoxPlaylists.Items.RemoveAt(ListBoxPlaylists.SelectedIndex)
     End Sub
 
-    Private Sub DeleteToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles DeleteToolStripMenuItem1.Click
+    Private Sub DeleteTrackToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DeleteTrackToolStripMenuItem.Click
         removeFromLibrary(ListViewTracks.SelectedIndices(0))
     End Sub
 
@@ -364,7 +364,7 @@ Public Class MainForm
         removeFromLibrary(ListViewTracks.SelectedIndices(0))
     End Sub
 
-    Private Sub OptionsToolStripMenuItem_Click_1(sender As System.Object, e As System.EventArgs) Handles OptionsToolStripMenuItem.Click
+    Private Sub OptionsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OptionsToolStripMenuItem.Click
         Options.Show()
     End Sub
 

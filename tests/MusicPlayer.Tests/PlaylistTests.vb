@@ -55,7 +55,7 @@ Public Class PlaylistTests
             Assert.Equal({"Morning", "Ann", "Days", "1999", "Jazz"}, rows(0))
             Assert.Equal({"plain.wav", "", "", "", ""}, rows(1))
             form.ListViewTracks.Items(1).Selected = True
-            form.DeleteToolStripMenuItem1.PerformClick()
+            form.DeleteTrackToolStripMenuItem.PerformClick()
             form.ListBoxPlaylists.SelectedItem = "B"
             Assert.Empty(form.ListViewTracks.Items)
         End Using
@@ -148,7 +148,7 @@ Public Class PlaylistTests
             form.PasteToolStripMenuItem.PerformClick()
             Assert.Equal({"a.mp3", "c.mp3", "song.wav"}, Titles(form))
             form.ListViewTracks.Items(0).Selected = True
-            form.DeleteToolStripMenuItem1.PerformClick()
+            form.DeleteTrackToolStripMenuItem.PerformClick()
             Assert.Equal({"c.mp3", "song.wav"}, Titles(form))
             Clipboard.SetText("/music/none.mp3")
             form.PasteToolStripMenuItem.PerformClick()
