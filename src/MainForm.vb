@@ -22,19 +22,16 @@ Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' Needs a selected playlist, because getPlaylist returns Nothing otherwise. objList is the
-    ''' same list that receives the track, so its last item is the new track.
+    ''' Needs a selected playlist, because getPlaylist returns Nothing otherwise.
     ''' </summary>
     Private Sub addToLibrary(ByVal track As Track)
-        Dim objList As List(Of Track) = getPlaylist.tracks
-
         getPlaylist.tracks.Add(track)
-        Dim objItem As New ListViewItem(objList(objList.Count - 1).ID3.title)
+        Dim objItem As New ListViewItem(track.ID3.title)
 
-        objItem.SubItems.Add(objList(objList.Count - 1).ID3.artist)
-        objItem.SubItems.Add(objList(objList.Count - 1).ID3.album)
-        objItem.SubItems.Add(objList(objList.Count - 1).ID3.year)
-        objItem.SubItems.Add(objList(objList.Count - 1).ID3.genre)
+        objItem.SubItems.Add(track.ID3.artist)
+        objItem.SubItems.Add(track.ID3.album)
+        objItem.SubItems.Add(track.ID3.year)
+        objItem.SubItems.Add(track.ID3.genre)
         Me.ListViewTracks.Items.Add(objItem)
     End Sub
 
@@ -71,7 +68,7 @@ Public Class MainForm
             Dim newPlaylist As New Playlist
             newPlaylist.load(f.FullName)
             playlists.Add(newPlaylist)
-            Me.ListBoxPlaylists.Items.Add(playlists(playlists.Count - 1).name)
+            Me.ListBoxPlaylists.Items.Add(newPlaylist.name)
         Next
         Me.WindowsMediaPlayer.settings.volume = 100
     End Sub
