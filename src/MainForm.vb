@@ -282,7 +282,7 @@ Public Class MainForm
 
     Private Sub ListBoxPlaylists_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListBoxPlaylists.MouseUp
         ' Right-click selects the item under the pointer first, so Delete and Rename act on it.
-        If (e.Button = Windows.Forms.MouseButtons.Right) And Not (sender.IndexFromPoint(e.X, e.Y) = -1) Then
+        If (e.Button = Windows.Forms.MouseButtons.Right) And Not (sender.IndexFromPoint(e.X, e.Y) = ListBox.NoMatches) Then
             ListBoxPlaylists.SelectedIndex = sender.IndexFromPoint(e.X, e.Y)
             Me.ContextPlaylists.Show(sender, e.X, e.Y)
         End If
