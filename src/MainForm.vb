@@ -44,6 +44,14 @@ Public Class MainForm
     End Sub
     '//Track related functions end
 
+    ''' <summary>
+    ''' InputBox returns an empty string on Cancel, so an empty name is refused. So is the name of
+    ''' an existing playlist, whose file would be emptied or be in the way.
+    ''' </summary>
+    Private Function isFreePlaylistName(ByVal name As String) As Boolean
+        Return Not name = "" And Not File.Exists(Path.Combine("playlists", name & ".xml"))
+    End Function
+
     '//WMP
     Private ended As Boolean = False
     ''' <summary>
@@ -269,9 +277,7 @@ Public Class MainForm
         Dim newPlay As New Playlist
         Dim str As String = InputBox("Type the name of the new playlist.", "Create playlist")
 
-        ' InputBox returns an empty string on Cancel, so Cancel creates no playlist. An existing
-        ' playlist's name is refused, since creating the file would empty that playlist.
-        If Not str = "" And Not File.Exists(Path.Combine("playlists", str & ".xml")) Then
+        If isFreePlaylistName(str) Then
             newPlay.Create(str)
             playlists.Add(newPlay)
             ListBoxPlaylists.Items.Add(newPlay.name)
@@ -299,9 +305,7 @@ Public Class MainForm
 
     Private Sub RenameToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RenameToolStripMenuItem.Click
         Dim str As String = InputBox("Type the new playlist name.", "Rename playlist", getPlaylist().name)
-        ' InputBox returns an empty string on Cancel, which keeps the name. The name of another
-        ' existing playlist is refused too, as its file is in the way.
-        If Not str = "" And Not File.Exists(Path.Combine("playlists", str & ".xml")) Then getPlaylist().name = str
+        If isFreePlaylistName(str) Then getPlaylist().name = str
         ListBoxPlaylists.Items(ListBoxPlaylists.SelectedIndex) = getPlaylist().name
     End Sub
 
